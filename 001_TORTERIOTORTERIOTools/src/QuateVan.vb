@@ -315,7 +315,8 @@ Public Class QuateVan
                       Optional ByVal ParamArr As String() = Nothing _
                              ) As QuateVan.TORTERIOMessage
         ' Any failure while building the message also leaves MyMsg as Nothing instead of raising.
-        On Error Resume Next
+        ' Try rather than On Error, which would clear the caller's Err object before it is read.
+        Try
         Dim MyMsg As QuateVan.TORTERIOMessage = Nothing
 
         ' Below the limit nothing is stored. MyMsg stays Nothing, ShowMessage has no effect and
@@ -339,7 +340,8 @@ Public Class QuateVan
         If ShowMessage AndAlso Not MyMsg Is Nothing Then MyMsg.Show()
         MessageAdd = MyMsg
 
-        On Error GoTo 0
+        Catch ex As Exception
+        End Try
     End Function
 
     Public Shared Function MessagesLastID( _
