@@ -5,17 +5,22 @@
 Public Class Dialogs
     Private Shared ReadOnly Handlers As New Queue(Of Action(Of Form))
     Private Shared ReadOnly Seen As New List(Of Form)
-    Private Shared Tick As Timer
+    Private Shared TickThread As Threading.Thread
 
+    ''' <summary>The texts of the modal windows that opened with no handler queued; each was closed with Cancel.</summary>
+    Public Shared ReadOnly Unexpected As New List(Of String)
+
+    ''' <summary>Queues the handlers; with none, only watches for unexpected windows.</summary>
     Public Shared Sub Answer(ParamArray answers As Action(Of Form)())
         For Each a As Action(Of Form) In answers
             Handlers.Enqueue(a)
         Next
         ' A timer ticks on the thread that made it, so each test's thread gets its own.
-        If Tick Is Nothing Then
-            Tick = New Timer With {.Interval = 100}
-            AddHandler Tick.Tick, AddressOf OnTick
-            Tick.Start()
+        If TickThread IsNot Threading.Thread.CurrentThread Then
+            TickThread = Threading.Thread.CurrentThread
+            Dim tick As New Timer With {.Interval = 100}
+            AddHandler tick.Tick, AddressOf OnTick
+            tick.Start()
         End If
     End Sub
 
@@ -27,15 +32,10 @@ Public Class Dialogs
     End Property
 
     Private Shared Sub OnTick(sender As Object, e As EventArgs)
-        If Handlers.Count = 0 Then
-            Tick.Dispose()
-            Tick = Nothing
-            Return
-        End If
         For Each f As Form In Application.OpenForms
             If f.Modal AndAlso f.Visible AndAlso Not Seen.Contains(f) Then
                 Seen.Add(f)
-                Dim handler As Action(Of Form) = Handlers.Dequeue()
+                Dim handler As Action(Of Form) = If(Handlers.Count > 0, Handlers.Dequeue(), Reply(DialogResult.Cancel, Sub(u) Unexpected.Add(Text(u))))
                 f.BeginInvoke(Sub() handler(f))
                 Return
             End If
@@ -50,9 +50,10 @@ Public Class Dialogs
                End Sub
     End Function
 
-    ''' <summary>The text of a message box.</summary>
+    ''' <summary>The text of a message box, or the title of another window.</summary>
     Public Shared Function Text(f As Form) As String
-        Return CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+        Dim field As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(field Is Nothing, f.Text, CStr(field.GetValue(f)))
     End Function
 
     ''' <summary>Enters a file name in a file dialog and confirms it.</summary>
@@ -66,13 +67,4 @@ Public Class Dialogs
                    CType(f.AcceptButton, Button).PerformClick()
                End Sub
     End Function
-
-    ''' <summary>Runs the UI thread's messages until the condition holds or ten seconds pass.</summary>
-    Public Shared Sub WaitFor(condition As Func(Of Boolean))
-        Dim until As Date = Now.AddSeconds(10)
-        While Not condition() AndAlso Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
 End Class

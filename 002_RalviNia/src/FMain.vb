@@ -294,12 +294,23 @@ Public Class FMain
         If drUpdates.Length > 0 Then
             'produkte gefunden, die zu aktualisieren sind
 
+            'gesamtfortschritt anzeigen
+            Dim totalProgress As New FTotalProgress
+            totalProgress.SetMaxProgress(drUpdates.Length)
+            totalProgress.ShowMe(Me)
+
             'produkte einzeln aktualisieren
             For Each dr As DataRow In Me.m_ProductsTable.Rows
                 If Not IsDBNull(dr("UPDATE")) Then
                     If dr("UPDATE") = True Then
                         dr("LASTUPDATE") = Now
-                        Me.DoUpdateForProduct(dr)
+                        totalProgress.SetUpdateProgramm(dr("PRODUCTNAME").ToString)
+                        Try
+                            Me.DoUpdateForProduct(dr)
+                            totalProgress.UpdateProgress(dr("PRODUCTNAME").ToString, False)
+                        Catch ex As Exception
+                            totalProgress.UpdateProgress(dr("PRODUCTNAME").ToString, True)
+                        End Try
                     End If
                 End If
             Next
@@ -308,6 +319,7 @@ Public Class FMain
             Me.SaveProductTable()
 
             MsgBox("Aktualisierung abgeschlossen.", MsgBoxStyle.Information)
+            totalProgress.Close()
         Else
             MsgBox("Keine Produkte zur Aktualisierung ausgewählt.", MsgBoxStyle.Information)
         End If
@@ -401,7 +413,7 @@ Public Class FMain
 
             'check ob ein initialversion angegeben ist
             Dim initVersion As Version = New Version(0, 0)
-            If dr("UPDATE_DB_INIT_VERSION").ToString Like "#.#??" Then
+            If dr("UPDATE_DB_INIT_VERSION").ToString Like "#.#" Then
                 initVersion = New Version(dr("UPDATE_DB_INIT_VERSION").ToString)
                 If initVersion > productDBVersion Then productDBVersion = initVersion
             End If
