@@ -49,9 +49,9 @@ Public Class FMainTests
         Assert.Equal(100, New FileInfo(Path.Combine(install, "docs", "notes.txt")).Length)
         Assert.Equal({"RalviNia.exe", "RalviNia.exe.config"}, Directory.GetFiles(install).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
 
-        Using pgrep As Process = Process.Start(New ProcessStartInfo("pkill", "-f " & install) With {.UseShellExecute = False})
-            pgrep.WaitForExit()
-            Assert.Equal(0, pgrep.ExitCode)
+        Using pkill As Process = Process.Start(New ProcessStartInfo("pkill", "-f " & install) With {.UseShellExecute = False})
+            pkill.WaitForExit()
+            Assert.Equal(0, pkill.ExitCode)
         End Using
     End Sub
 
