@@ -355,12 +355,12 @@ Public Class QuateVan
             tLastID = pMsgCounter_LastErrCritical
         Else
             If Not pMsgColl Is Nothing AndAlso pMsgColl.Count > 0 Then
-                ' Reads by position and reports the position as the ID, which relies on position
-                ' and ID matching. It scans from the newest entry back and stops at the first one
-                ' with Type >= MsgTypeMin.
-                For i As Integer = pMsgCounter To 1 Step -1
+                ' Reads by position and reports that message's ID, since IDs go on past messages
+                ' removed by clearMessages. It scans from the newest entry back and stops at the
+                ' first one with Type >= MsgTypeMin.
+                For i As Integer = pMsgColl.Count To 1 Step -1
                     If CType(pMsgColl(i), TORTERIOMessage).Type >= MsgTypeMin Then
-                        tLastID = i
+                        tLastID = CType(pMsgColl(i), TORTERIOMessage).ID
                         Exit For
                     End If
                 Next
@@ -392,9 +392,10 @@ Public Class QuateVan
         ' starts at 5, and any StartID below 1 starts at 1.
         Dim StartIntI As Integer = CInt(IIf(StartID < 1, 1, StartID + 1))
 
-        If Not pMsgColl Is Nothing AndAlso pMsgColl.Count >= StartID Then
-            For I As Long = StartIntI To pMsgColl.Count
-                If CType(pMsgColl(I), QuateVan.TORTERIOMessage).Type >= MsgTypeMin Then MyForm.MessagesAddToList(CType(pMsgColl(I), QuateVan.TORTERIOMessage))
+        ' IDs are compared, not positions, which differ once clearMessages has removed messages.
+        If Not pMsgColl Is Nothing Then
+            For I As Long = 1 To pMsgColl.Count
+                If CType(pMsgColl(I), QuateVan.TORTERIOMessage).ID >= StartIntI AndAlso CType(pMsgColl(I), QuateVan.TORTERIOMessage).Type >= MsgTypeMin Then MyForm.MessagesAddToList(CType(pMsgColl(I), QuateVan.TORTERIOMessage))
             Next
         End If
 

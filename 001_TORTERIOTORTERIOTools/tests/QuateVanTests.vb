@@ -85,7 +85,7 @@ Public Class QuateVanTests
 
     <Fact>
     Public Sub MessagesShow_ListsFromStartIDAndTypeAndShowsDetails()
-        Dim start As Long = If(MessageColl Is Nothing, 0, MessageColl.Count)
+        Dim start As Long = MessagesLastID(MsgTypes.unknown)
         Dim info As TORTERIOMessage = MessageAdd("info", "Tests", Nothing, MsgTypes.IsMessage)
         Dim warning As TORTERIOMessage = MessageAdd("warning", "Tests", Nothing, MsgTypes.IsError_NonCritical)
         Dim critical As TORTERIOMessage = MessageAdd("critical", "Tests", New Exception("boom"), MsgTypes.IsError_Critical)
@@ -168,6 +168,18 @@ Public Class QuateVanTests
 
         Assert.True(clearMessages())
         Assert.Empty(getMessages(MsgTypes.unknown))
-        Assert.Equal(warning.ID + 1, MessageAdd("after", "Tests", Nothing, MsgTypes.IsMessage).ID)
+        Dim after As TORTERIOMessage = MessageAdd("after", "Tests", Nothing, MsgTypes.IsMessage)
+        Assert.Equal(warning.ID + 1, after.ID)
+
+        ' IDs go on past the cleared ones, so they no longer match positions in the collection
+        Assert.Equal(CLng(after.ID), MessagesLastID(MsgTypes.IsMessage))
+        Dim listed As String() = Nothing
+        Dialogs.Answer(Sub(f)
+                           listed = CType(f, F_MessagesMain).LST_Messages.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text).ToArray()
+                           f.Close()
+                       End Sub)
+        MessageAdd("newest", "Tests", Nothing, MsgTypes.IsMessage)
+        MessagesShow(after.ID, MsgTypes.IsMessage)
+        Assert.Equal({"newest"}, listed)
     End Sub
 End Class
