@@ -14,9 +14,9 @@ Public Class FDownloadProgress
         End If
         ' UserState must carry a Task whose AsyncState is the download Uri.
         lFile.Text = System.IO.Path.GetFileName(CType(e.UserState.Task.AsyncState, Uri).AbsolutePath)
-        ' Set Maximum before Value so Value stays within range.
-        pbProgress.Maximum = e.TotalBytesToReceive
-        pbProgress.Value = e.BytesReceived
+        ' The bar counts percent, which stays in range for an unknown length (-1) and for files over 2 GB.
+        pbProgress.Maximum = 100
+        pbProgress.Value = e.ProgressPercentage
         Dim MB As Double = Math.Round(e.BytesReceived / 1024 / 1024, 2)
         lValue.Text = MB & "MB"
         lMax.Text = Math.Round(e.TotalBytesToReceive / 1024 / 1024, 2) & "MB"

@@ -104,6 +104,8 @@ Public Class FMain
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            'im batch betrieb die app auch nach einem fehler schliessen
+            If Me.m_BatchMode Then Me.Close()
         End Try
 
     End Sub
@@ -121,8 +123,9 @@ Public Class FMain
     ''' <returns>Der Rückgabewert des User (Form- bzw. Konsolenmodus</returns>
     Private Function MsgBox(ByVal text As String, Optional ByVal buttons As MessageBoxButtons = MessageBoxButtons.OK, Optional caption As String = Nothing) As Object
         If Me.m_BatchMode Then
-            'commandline ausgabe
+            'commandline ausgabe; im batch betrieb werden nur fehler gemeldet, der exit code zeigt sie dem aufrufer
             Console.WriteLine(text)
+            Environment.ExitCode = 1
             Return 0
         Else
             'wenn nicht im konsolen betrieb, dann vb standard messagebox anzeigen
@@ -389,7 +392,7 @@ Public Class FMain
         End If
 
         'changelog anzeigen
-        If dr("CHANGELOG") <> String.Empty Then
+        If dr("CHANGELOG").ToString <> String.Empty Then
             Try
                 Process.Start(dr("CHANGELOG"))
             Catch ex As Exception
@@ -408,14 +411,14 @@ Public Class FMain
 
 
         If Not cn Is Nothing AndAlso cn.State = ConnectionState.Open Then
+            Try
             'version abrufen
             Dim productDBVersion As Version = Me.GetDBVersion(cn, dr("UPDATE_DB_PROVIDER"))
 
             'check ob ein initialversion angegeben ist
             Dim initVersion As Version = New Version(0, 0)
-            If dr("UPDATE_DB_INIT_VERSION").ToString Like "#.#" Then
-                initVersion = New Version(dr("UPDATE_DB_INIT_VERSION").ToString)
-                If initVersion > productDBVersion Then productDBVersion = initVersion
+            If Version.TryParse(dr("UPDATE_DB_INIT_VERSION").ToString, initVersion) Then
+                If Not productDBVersion Is Nothing AndAlso initVersion > productDBVersion Then productDBVersion = initVersion
             End If
 
             'temp pfad
@@ -455,11 +458,13 @@ Public Class FMain
                 End If
             End If
 
+            Finally
             Try
                 cn.Close()
                 cn.Dispose()
             Catch ex As Exception
 
+            End Try
             End Try
         End If
 
@@ -473,7 +478,7 @@ Public Class FMain
         Dim res As String = path
 
         For Each s As String In envVars.Keys
-            res = res.Replace("%" & s.ToUpper & "%", envVars(s))
+            res = Replace(res, "%" & s & "%", envVars(s), Compare:=CompareMethod.Text) & ""
         Next
         Return res
     End Function

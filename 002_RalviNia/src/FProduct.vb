@@ -76,12 +76,18 @@ Public Class FProduct
         Dim Factory As DbProviderFactory = DbProviderFactories.GetFactory(CType(cmbFactories.SelectedItem, DataRowView).Row)
 
         ConnFrm.ConnectionStringBuilder = Factory.CreateConnectionStringBuilder()
-        ' Loads the current string so the builder dialog starts from the existing values.
-        ConnFrm.ConnectionStringBuilder.ConnectionString = txtConnectionString.Text
+        ' Loads the current string so the builder dialog starts from the existing values; a string it
+        ' cannot read is reported, and the dialog then starts empty.
+        Try
+            ConnFrm.ConnectionStringBuilder.ConnectionString = txtConnectionString.Text
+        Catch ex As ArgumentException
+            MsgBox("Der Verbindungsstring konnte nicht gelesen werden." & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Verbindungsstring...")
+        End Try
 
         If ConnFrm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             txtConnectionString.Text = ConnFrm.ConnectionStringBuilder.ConnectionString
         End If
+        ConnFrm.Dispose()
     End Sub
 
     Private Sub cmdTestConnection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTestConnection.Click
@@ -110,6 +116,7 @@ Public Class FProduct
             fm.dgTable.DataSource = dt
             ' The table list is shown modally before the success message appears.
             fm.ShowDialog()
+            fm.Dispose()
 
             MsgBox("Verbindung erfolgreich." & vbCrLf & "Aktuelle Datenbankversion:" & Version)
         Catch ex As Exception

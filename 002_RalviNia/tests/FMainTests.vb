@@ -137,6 +137,7 @@ Public Class FMainTests
         Using main As FMain = Program.OpenMain()
             Dim table As DataTable = Program.Products(main)
             Dim viewer As DataRow = Program.AddProduct(table, "Viewer", local, "viewer")
+            viewer("CHANGELOG") = DBNull.Value
             Program.AddProduct(table, "Missing", Program.TempDir(), "missing")
             Dim log As String() = Nothing
             Dialogs.Answer(Dialogs.Reply(DialogResult.OK, Sub(f) log = Application.OpenForms.OfType(Of FTotalProgress)().Single().lbx_UpdateLog.Items.Cast(Of String).ToArray()))
@@ -149,26 +150,44 @@ Public Class FMainTests
             Assert.False(IsDBNull(viewer("LASTUPDATE")))
             Assert.Contains("<LASTUPDATE>", IO.File.ReadAllText(Program.ProductsXml))
         End Using
+
+        ' a server that sends no length (-1), and a file over 2 GB
+        Dim download As New Threading.Tasks.TaskCompletionSource(Of Object)(New Uri("file:///srv/viewer/big.dll"))
+        Dim progress = Function(percent As Integer, received As Long, total As Long) CType(Activator.CreateInstance(GetType(Net.DownloadProgressChangedEventArgs),
+            BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Object() {percent, download, received, total}, Nothing), Net.DownloadProgressChangedEventArgs)
+        Using form As New FDownloadProgress
+            form.UpdateProgress(progress(0, 5000, -1))
+            form.UpdateProgress(progress(50, 1500000000, 3000000000))
+            Assert.Equal("big.dll", form.lFile.Text)
+            Assert.Equal(50, form.pbProgress.Value)
+        End Using
     End Sub
 
     <Fact>
     Public Sub DatabaseUpdate_RunsTheServersScriptsAboveTheVersionAndRecordsThem()
         Dim server As String = Program.NewServer()
         Directory.CreateDirectory(Path.Combine(server, "viewerdb"))
-        IO.File.WriteAllText(Path.Combine(server, "viewerdb", "1.0.sql"), "THIS IS NO SQL")
-        IO.File.WriteAllText(Path.Combine(server, "viewerdb", "1.1.sql"), "CREATE TABLE Drawings (Name VARCHAR(20))" & vbCrLf & "GO" & vbCrLf & "INSERT INTO Drawings VALUES ('plan')" & vbCrLf)
+        IO.File.WriteAllText(Path.Combine(server, "viewerdb", "1.10.sql"), "THIS IS NO SQL")
+        IO.File.WriteAllText(Path.Combine(server, "viewerdb", "1.11.sql"), "CREATE TABLE Drawings (Name VARCHAR(20))" & vbCrLf & "GO" & vbCrLf & "INSERT INTO Drawings VALUES ('plan')" & vbCrLf)
         IO.File.WriteAllText(Path.Combine(server, "viewerdb", "2.0.sql"), "INSERT INTO Drawings VALUES ('cut')")
 
         Using main As FMain = Program.OpenMain()
             Dim row As DataRow = Program.AddProduct(Program.Products(main), "Viewer", "/nowhere", "viewer")
-            Program.AddDatabase(row, "ralvinia_test_server", remotePath:="viewerdb", initVersion:="1.0")
+            Program.AddDatabase(row, "ralvinia_test_server", remotePath:="viewerdb", initVersion:="1.10")
+            ' a database whose version cannot be read is left as it is
+            Dim plain As DataRow = Program.AddProduct(Program.Products(main), "Plain", "/nowhere", "plain")
+            Program.AddDatabase(plain, "ralvinia_test_plain", remotePath:="viewerdb", initVersion:="1.0")
+            Program.Query("ralvinia_test_plain", "DROP TABLE _Version")
             Dim messages As New List(Of String)
-            Dialogs.Answer(Dialogs.Reply(DialogResult.OK, Sub(f) messages.Add(Dialogs.Text(f))), Dialogs.Reply(DialogResult.OK, Sub(f) messages.Add(Dialogs.Text(f))))
+            Dim reply As Action(Of Form) = Dialogs.Reply(DialogResult.OK, Sub(f) messages.Add(Dialogs.Text(f)))
+            Dialogs.Answer(reply, reply, reply)
             main.cmdDBUpdate.PerformClick()
 
-            Assert.Equal({"Datenbankupdate wurde erfolgreich durchgeführt.", "Aktualisierung abgeschlossen."}, messages)
+            Assert.Equal("Datenbankupdate wurde erfolgreich durchgeführt.", messages(0))
+            Assert.StartsWith("Fehler beim lesen der Datenbankversion.", messages(1))
+            Assert.Equal("Aktualisierung abgeschlossen.", messages(2))
         End Using
-        Assert.Equal({"1.1", "2.0"}, Program.Query("ralvinia_test_server", "SELECT Major, Minor FROM _Version ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "." & r(1)))
+        Assert.Equal({"1.11", "2.0"}, Program.Query("ralvinia_test_server", "SELECT Major, Minor FROM _Version ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "." & r(1)))
         Assert.Equal(2, Program.Query("ralvinia_test_server", "SELECT * FROM Drawings").Rows.Count)
     End Sub
 
@@ -240,6 +259,13 @@ Public Class FMainTests
         Assert.Equal(Tuple.Create(1, "Productsconfig not found." & vbLf), Program.Run(install, "x", "viewer", "-update"))
         IO.File.WriteAllText(Path.Combine(install, "products.ishproducts"), "<NewDataSet />")
         Assert.Equal(Tuple.Create(1, "No Products configured, or Product not found." & vbLf), Program.Run(install, "x", "viewer", "-update"))
+
+        ' the product's server folder is missing, and its database cannot be reached
+        IO.File.WriteAllText(Path.Combine(install, "products.ishproducts"), "<NewDataSet><PRODUCTS><PRODUCTNAME>viewer</PRODUCTNAME><LOCALPATH>/nowhere</LOCALPATH>" &
+            "<REMOTEPATH>missing</REMOTEPATH><UPDATE_DB_PROVIDER>System.Data.Odbc</UPDATE_DB_PROVIDER><UPDATE_DB_CONNECTIONSTRING>" &
+            Program.ConnectionString("ralvinia_test_none") & "</UPDATE_DB_CONNECTIONSTRING></PRODUCTS></NewDataSet>")
+        Assert.Equal(1, Program.Run(install, "x", "viewer", "-update").Item1)
+        Assert.Equal(1, Program.Run(install, "x", "viewer", "-dbupdate").Item1)
     End Sub
 
     <Fact>
@@ -254,14 +280,20 @@ Public Class FMainTests
         Program.Query("ralvinia_test_conn", "INSERT INTO _Version (Major, Minor) VALUES (3, 4)")
 
         Dim tables As String() = Nothing, message As String = Nothing, connection As String = Nothing
+        Dim unread As String = Nothing, unreadMessage As String = Nothing
         Dialogs.Answer(Sub(f)
                            Dim p As FProduct = CType(f, FProduct)
+                           p.txtConnectionString.Text = "Server=localhost;Database"
+                           p.cmdEditConnectionString.PerformClick()
+                           unread = p.txtConnectionString.Text
                            p.txtConnectionString.Text = Program.ConnectionString("wrong")
                            p.cmdEditConnectionString.PerformClick()
                            connection = p.txtConnectionString.Text
                            p.cmdTestConnection.PerformClick()
                            p.cmdOK.PerformClick()
                        End Sub,
+                       Dialogs.Reply(DialogResult.OK, Sub(f) unreadMessage = Dialogs.Text(f)),
+                       Dialogs.Reply(DialogResult.Cancel),
                        Sub(f)
                            Dim c As FConnStringBuilder = CType(f, FConnStringBuilder)
                            c.ConnectionStringBuilder("Database") = "ralvinia_test_conn"
@@ -272,6 +304,8 @@ Public Class FMainTests
         Using p As New FProduct With {.ProductRow = row}
             Assert.Equal(DialogResult.OK, p.ShowDialog())
         End Using
+        Assert.StartsWith("Der Verbindungsstring konnte nicht gelesen werden.", unreadMessage)
+        Assert.Equal("Server=localhost;Database", unread)
         Assert.Contains("ralvinia_test_conn", connection)
         Assert.Equal({"_Version"}, tables)
         Assert.Equal("Verbindung erfolgreich." & vbCrLf & "Aktuelle Datenbankversion:1", message)
