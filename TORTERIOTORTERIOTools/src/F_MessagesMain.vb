@@ -5,14 +5,14 @@ Public Class F_MessagesMain
 
 
 
-  Private Sub F_Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub F_MessagesMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     InitializeValues()
 
   End Sub
 
  
-  Private Sub F_Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+  Private Sub F_MessagesMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
     myFinalize()
 
@@ -188,23 +188,15 @@ Public Class F_MessagesMain
 
   Private Sub CMD_ShowAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_ShowAll.Click
 
-    Dim cUser As Long
-
     LST_Messages.Items.Clear()
-    cUser = -1
-    MessagesShow(cUser, 0, Me)
+    MessagesShow(-1, MsgTypes.unknown, Me)
 
   End Sub
 
   Private Sub CMD_Export_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_Export.Click
 
-    Dim XMsg As List(Of TORTERIOMessage)
     Dim DLG As DialogResult
-    Dim Sfile As String
     Dim DialogSaveFile As SaveFileDialog
-    Dim fs As System.IO.FileStream = Nothing
-
-    XMsg = getMessages(MsgTypes.unknown)
 
     Try
       DialogSaveFile = New SaveFileDialog
@@ -221,18 +213,13 @@ Public Class F_MessagesMain
 
 
       If DLG = Windows.Forms.DialogResult.OK Then
-        Sfile = DialogSaveFile.FileName
-        exportMessages(DialogSaveFile.FileName, 0, True, True, False, -1)
+        exportMessages(DialogSaveFile.FileName, MsgTypes.unknown, True, True, False, -1)
 
       End If
 
     Catch ex As Exception
       'Konnte nicht schreiben//Meldung sichern....
       MsgBox(String.Concat("Unbekannter Fehler bei Xml-Export" & vbNewLine & ex.Message))
-    Finally
-      If fs Is Nothing = False Then
-        fs.Close()
-      End If
     End Try
   End Sub
 #End Region

@@ -673,7 +673,6 @@ Public Class QuateVan
     ''' </summary>
     Public Shared Function clearMessages() As Boolean
 
-        Dim IsOK As Boolean = True
         Try
             If Not pMsgColl Is Nothing Then
                 pMsgColl.Clear()
@@ -681,7 +680,7 @@ Public Class QuateVan
         Catch ex As Exception
         End Try
 
-        Return IsOK
+        Return True
     End Function
 
     Public Shared Function TORTERIODateTimeCurrent() As String
