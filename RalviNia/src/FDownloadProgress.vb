@@ -25,7 +25,7 @@ Public Class FDownloadProgress
         ' The guard skips zero elapsed time.
         If (Now - m_FirstProgressTime).TotalSeconds > 0 Then lblSpeed.Text = Format(MB / (Now - m_FirstProgressTime).TotalSeconds * 1024, "N1") & " kb/s"
     End Sub
-    Public Sub Clsoe()
+    Public Sub CloseAndDispose()
         Me.Close()
         MyBase.Dispose()
     End Sub

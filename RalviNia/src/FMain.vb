@@ -68,7 +68,7 @@ Public Class FMain
                         If dr IsNot Nothing Then
                             'zielprodukt gefunden
                             If My.Application.CommandLineArgs(2) = "-update" Then
-                                DoUpdate(ReplaceEnvTokes(CType(dr("LOCALPATH"), String)), GetUpdateConfig(CType(dr("REMOTEPATH"), String), True))
+                                DoUpdate(ReplaceEnvTokens(CType(dr("LOCALPATH"), String)), GetUpdateConfig(CType(dr("REMOTEPATH"), String), True))
                             ElseIf My.Application.CommandLineArgs(2) = "-dbupdate" Then
                                 DoDBUpdateForProduct(dr, False)
                             End If
@@ -337,7 +337,7 @@ Public Class FMain
         For Each dr As DataRow In Me.m_ProductsTable.Rows
             If Not IsDBNull(dr("UPDATE")) Then
                 If dr("UPDATE") = True Then
-                    Dim res() As String = TORTERIO.RegUpdate.Update.Update.CheckIfUpdatesAvailable(Me.ReplaceEnvTokes(CType(dr("LOCALPATH"), String)), Me.GetUpdateConfig(CType(dr("REMOTEPATH"), String)))
+                    Dim res() As String = TORTERIO.RegUpdate.Update.Update.CheckIfUpdatesAvailable(Me.ReplaceEnvTokens(CType(dr("LOCALPATH"), String)), Me.GetUpdateConfig(CType(dr("REMOTEPATH"), String)))
                     If (Not res Is Nothing) AndAlso (res.Length > 0) Then
                         dr("UPDATEAVIABLE_FILES") = Join(res, vbNewLine)
                         dr("UPDATEAVIABLE") = True
@@ -381,7 +381,7 @@ Public Class FMain
     Private Sub DoUpdateForProduct(ByVal dr As DataRow)
 
         'updates durchführen
-        DoUpdate(Me.ReplaceEnvTokes(CType(dr("LOCALPATH"), String)), Me.GetUpdateConfig(CType(dr("REMOTEPATH"), String)))
+        DoUpdate(Me.ReplaceEnvTokens(CType(dr("LOCALPATH"), String)), Me.GetUpdateConfig(CType(dr("REMOTEPATH"), String)))
 
         'datenbankupdate
         If Not IsDBNull(dr("UPDATE_DB")) Then
@@ -473,7 +473,7 @@ Public Class FMain
     ''' <summary>
     ''' ersetzt die umgebungsvariablen in den pfaden
     ''' </summary>
-    Private Function ReplaceEnvTokes(ByVal path As String) As String
+    Private Function ReplaceEnvTokens(ByVal path As String) As String
         Dim envVars As System.Collections.IDictionary = Environment.GetEnvironmentVariables
         Dim res As String = path
 
@@ -534,8 +534,8 @@ Public Class FMain
             Dim cmd As Common.DbCommand = cn.CreateCommand
             cmd.CommandText = "SELECT Major,Minor FROM _Version ORDER BY Major DESC,Minor DESC"
 
-            Dim factroy As Common.DbProviderFactory = Common.DbProviderFactories.GetFactory(provider)
-            Dim da As Common.DbDataAdapter = factroy.CreateDataAdapter
+            Dim factory As Common.DbProviderFactory = Common.DbProviderFactories.GetFactory(provider)
+            Dim da As Common.DbDataAdapter = factory.CreateDataAdapter
             Dim dt As New DataTable
 
             da.SelectCommand = cmd
@@ -574,8 +574,8 @@ Public Class FMain
 
                 cmd = cn.CreateCommand
 
-                Dim factroy As Common.DbProviderFactory = Common.DbProviderFactories.GetFactory(provider)
-                Dim da As Common.DbDataAdapter = factroy.CreateDataAdapter
+                Dim factory As Common.DbProviderFactory = Common.DbProviderFactories.GetFactory(provider)
+                Dim da As Common.DbDataAdapter = factory.CreateDataAdapter
 
                 da.SelectCommand = cn.CreateCommand
                 da.SelectCommand.CommandText = "SELECT * FROM sys.tables"

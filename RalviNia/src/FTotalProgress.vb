@@ -6,7 +6,7 @@ Public Class FTotalProgress
 
     End Sub
 
-    'Deklariert die Methode "Update_Progress"'
+    'Deklariert die Methode "UpdateProgress"'
     Public Sub UpdateProgress(updatedProduct As String, wasError As Boolean)
         'Aktualisiert die Progressbar um 1 schrittweite nach oben
         If (prgb_TotalProgress.Value + 1) <= prgb_TotalProgress.Maximum Then

@@ -121,7 +121,7 @@ Namespace Global.TORTERIO.RegUpdate
                         Next
                         Throw
                     Finally
-                        If form IsNot Nothing Then form.Clsoe()
+                        If form IsNot Nothing Then form.CloseAndDispose()
                     End Try
                 End Using
 
